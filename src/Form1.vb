@@ -137,6 +137,14 @@ Public Class Form1
                 Led7.BackColor = Color.White
 
             End If
+            If relay_states And &H80 Then
+                ButtonRelay8.BackColor = Color.Red
+                Led8.BackColor = Color.Red
+            Else
+                ButtonRelay8.BackColor = Color.White
+                Led8.BackColor = Color.White
+
+            End If
 
         End If
         ' Blinks on every tick, even with no port open, to show the timer is running.

@@ -4,7 +4,6 @@
 ' loaded into the program, lets Mono's SerialPort open it.
 ' Start it before the program, as root: mono RelayBoard.exe [port] [version] [supply in tenths of a volt]
 Imports System.Runtime.InteropServices
-Imports System.Threading
 
 Public Class RelayBoard
     Implements IDisposable

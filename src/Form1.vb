@@ -57,13 +57,15 @@ Public Class Form1
     ''' </summary>
     Private Sub READUSBRLY16(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         If (USB_PORT.IsOpen) Then
-            
+            ' A board that answers late or is unplugged closes the port, as at connection.
+            Try
             SerBuf(0) = &H5A
             USB_PORT.Write(SerBuf, 0, 1)
-            ' Spins on the UI thread until both reply bytes are buffered. ReadTimeout does not
-            ' bound this loop, so the form stops responding while the board is silent.
+            ' Waits on the UI thread until both reply bytes are buffered, for ReadTimeout at most;
+            ' the Read then throws if none has come.
+            Dim deadline As Date = Now.AddMilliseconds(USB_PORT.ReadTimeout)
             Do
-            Loop Until USB_PORT.BytesToRead >= 2
+            Loop Until USB_PORT.BytesToRead >= 2 Or Now > deadline
             USB_PORT.Read(SerBuf, 0, 2)
             ' SerBuf(1) is the second byte of the &H5A reply.
             TextBoxVer.Text = SerBuf(1)
@@ -145,6 +147,13 @@ Public Class Form1
                 Led8.BackColor = Color.White
 
             End If
+            Catch ex As Exception
+                USB_PORT.Close()
+                ' Under Mono a timer that is still in its tick keeps the message loop busy.
+                Timer1.Stop()
+                MessageBox.Show("RLY16L PAS RECONNU ")
+                Timer1.Start()
+            End Try
 
         End If
         ' Blinks on every tick, even with no port open, to show the timer is running.

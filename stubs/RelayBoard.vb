@@ -10,6 +10,8 @@ Public Class RelayBoard
 
     ' Bit n-1 holds relay n, as the board reports it.
     Public Relays As Byte
+    ' Milliseconds that the board waits before each answer.
+    Public Delay As Integer
     Private ReadOnly PortName As String
     Private ReadOnly Version As Byte
     Private ReadOnly Supply As Byte
@@ -83,6 +85,7 @@ Public Class RelayBoard
     End Sub
 
     Private Sub Answer(ByVal ParamArray bytes As Byte())
+        Threading.Thread.Sleep(Delay)
         write(Master, bytes, New IntPtr(bytes.Length))
     End Sub
 

@@ -78,6 +78,16 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub ABoardThatAnswersLateIsLetGoWithoutFreezingTheForm()
+        Connect()
+        ' Later than the port's read timeout, and later than the whole test may wait.
+        Board.Delay = 5000
+        Dim waited = Diagnostics.Stopwatch.StartNew()
+        Assert.Equal({"RLY16L PAS RECONNU "}, Answering(DialogResult.OK, Sub() WaitFor(Function() Not PortIsOpen())))
+        Assert.InRange(waited.ElapsedMilliseconds, 0, 2000)
+    End Sub
+
+    <Fact>
     Public Sub EachRelayButtonSwitchesItsRelayOnThenOff()
         Connect()
         For relay = 1 To 8

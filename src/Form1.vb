@@ -346,11 +346,10 @@ Public Class Form1
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim myDialogResult As Integer
-        Dim DefaultButton As MessageBoxDefaultButton = MessageBoxDefaultButton.Button1
         myDialogResult = MessageBox.Show(" Voulez vous quitter ?", "Arret total", _
                                           MessageBoxButtons.YesNo, _
                                           MessageBoxIcon.Exclamation, _
-                                          DefaultButton, 0, False)
+                                          MessageBoxDefaultButton.Button1, 0, False)
         If myDialogResult = DialogResult.Yes Then
             USB_PORT.Close()
             Me.Close()
